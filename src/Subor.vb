@@ -51,28 +51,28 @@ errors: OtvorSubor = False
         ' Closing-quote variants add 1 so the cut keeps the quote. Example: in He said "Go." the
         ' ." pair is at 12 and the cut is at 13.
         i2 = InStrRev(retazec, ".'", , CompareMethod.Binary) + 1
-        If (id < i2) Then
+        If (id < i2) And (i2 > 1) Then
             id = i2
         End If
         i2 = InStrRev(retazec, "?'", , CompareMethod.Binary) + 1
-        If (id < i2) Then
+        If (id < i2) And (i2 > 1) Then
             id = i2
         End If
         i2 = InStrRev(retazec, "!'", , CompareMethod.Binary) + 1
-        If (id < i2) Then
+        If (id < i2) And (i2 > 1) Then
             id = i2
         End If
 
         i2 = InStrRev(retazec, ".""", , CompareMethod.Binary) + 1
-        If (id < i2) Then
+        If (id < i2) And (i2 > 1) Then
             id = i2
         End If
         i2 = InStrRev(retazec, "!""", , CompareMethod.Binary) + 1
-        If (id < i2) Then
+        If (id < i2) And (i2 > 1) Then
             id = i2
         End If
         i2 = InStrRev(retazec, "?""", , CompareMethod.Binary) + 1
-        If (id < i2) Then
+        If (id < i2) And (i2 > 1) Then
             id = i2
         End If
 
@@ -519,7 +519,7 @@ errors: OtvorSubor = False
             With p
                 i1 = 1
                 For retazec = 1 To pocet - 1
-                    Dim str As String = Mid(s, l_limit * (retazec - 1) + 1, 63000)
+                    Dim str As String = Mid(s, i1, 63000)
                     Dim i2 As Long = TrimIndex(str)
 
                     tmp = tmp & Mid(s, i1, i2) & CRLF & tagSplit & CRLF & .header
