@@ -124,7 +124,7 @@ errors: OtvorSubor = False
         L = LOF(1)
 
         ' Testujeme velkost suboru
-        If ((L - spracovane) >= blockSize) Then
+        If ((L - spracovane) > blockSize) Then
             nacitane = InputString(1, blockSize)
             spracovane += blockSize
             i1 = TrimIndex(nacitane)
