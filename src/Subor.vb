@@ -392,6 +392,7 @@ errors: OtvorSubor = False
         End If
 
         FileClose(1)
+        ProcessFile = True
     End Function
 
     Public Function ProcessFile2(ByVal nazov As String, ByRef p As TiParams) As Boolean

@@ -25,11 +25,13 @@ Public Class SuborTests
     End Sub
 
     <Fact>
-    Public Sub ProcessFile_AMissingFileWritesNothing()
+    Public Sub ProcessFile_AMissingFileWritesNothingAndGivesFalseAWrittenOneTrue()
         InTempFolder()
         Assert.False(Subor.ProcessFile("missing.txt", Params(8192, 2)))
         Assert.False(Subor.ProcessFile2("missing.txt", Params(8192, 2)))
         Assert.Empty(IO.Directory.GetFiles("."))
+        IO.File.WriteAllText("book.txt", Sentences(10))
+        Assert.True(Subor.ProcessFile("book.txt", Params(8192, 2)))
     End Sub
 
     <Fact>
