@@ -524,8 +524,7 @@ errors: OtvorSubor = False
                     Dim i2 As Long = TrimIndex(str)
 
                     tmp = tmp & Mid(s, i1, i2) & CRLF & tagSplit & CRLF & .header
-                    ' The character right after each cut is skipped.
-                    i1 += i2 + 1
+                    i1 += i2
                 Next
                 If (i1 <= dlzka) Then
                     tmp &= Mid(s, i1, dlzka - i1 + 1)

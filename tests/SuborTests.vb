@@ -17,9 +17,9 @@ Public Class SuborTests
         Dim p As TiParams = Params(163840, 1)
         Dim pieces = Subor.RozdelKapitolu(chapter, p).Split({SplitTag & Header}, StringSplitOptions.None)
         Assert.Equal(3, pieces.Length)
-        Assert.All(pieces, Sub(piece) Assert.StartsWith("Sentence", piece))
+        Assert.All(pieces, Sub(piece) Assert.StartsWith("Sentence", LTrim(piece)))
         Assert.All(pieces.Take(2), Sub(piece) Assert.EndsWith("here.", piece))
-        Assert.Equal(chapter, String.Join(" ", pieces))
+        Assert.Equal(chapter, String.Join("", pieces))
         p.split = False
         Assert.Equal(chapter, Subor.RozdelKapitolu(chapter, p))
     End Sub
