@@ -61,7 +61,7 @@ Public Class JobTests
         Assert.All(parts, Sub(p) Assert.True(p.Length <= 4096 + Header.Length))
         Assert.All(parts.Take(parts.Count - 1), Sub(p) Assert.EndsWith("here.", p))
         Assert.Equal(text, String.Join(" ", parts.Select(Function(p) p.Substring(Header.Length))))
-        ' A rest of exactly one part, ending after its last sentence end, is written whole.
+        ' A rest of exactly one part that ends mid-sentence is written whole.
         Using f As Form1 = FormWithBook(text.Substring(0, 4096))
             f.hsbSize.Value = 8192
             f.btnCreate.PerformClick()
