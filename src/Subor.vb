@@ -431,7 +431,7 @@ errors: OtvorSubor = False
             ' book. Otherwise they are cut by size.
             If EOF(1) Then
                 If (((i1 = 1) Or (save <> "")) And (IsInRange(zvysokKapitol, p))) Then
-                    save = save & "<--split-->" & CRLF & p.header & zvysokKapitol
+                    save = save & tagSplit & CRLF & p.header & zvysokKapitol
                 Else
                     save = save & RozdelKapitolu(zvysokKapitol, p)
                 End If
@@ -487,7 +487,7 @@ errors: OtvorSubor = False
 
         For i1 = 1 To pocet - 1
             If Not ((tmp = "" And i1 = 1) Or Not (IsInRange(pole(i1), p)) Or (p.join And i1 = 1)) Then
-                pole(i1) = "<--split-->" & CRLF & p.header & pole(i1)
+                pole(i1) = tagSplit & CRLF & p.header & pole(i1)
             End If
         Next
 
