@@ -506,7 +506,7 @@ errors: OtvorSubor = False
 
     Public Function RozdelKapitolu(ByRef s As String, ByRef p As TiParams) As String
         Dim dlzka, i1 As Long
-        Dim pocet, retazec As Integer
+        Dim pocet, cast As Integer
         Dim tmp As String
 
         tmp = ""
@@ -519,9 +519,8 @@ errors: OtvorSubor = False
             If ((dlzka Mod l_limit) <> 0) Then pocet += 1
             With p
                 i1 = 1
-                For retazec = 1 To pocet - 1
-                    Dim str As String = Mid(s, i1, 63000)
-                    Dim i2 As Long = TrimIndex(str)
+                For cast = 1 To pocet - 1
+                    Dim i2 As Long = TrimIndex(Mid(s, i1, l_limit))
 
                     tmp = tmp & Mid(s, i1, i2) & CRLF & tagSplit & CRLF & .header
                     i1 += i2
