@@ -160,7 +160,7 @@ Public Class Form1
         ' Calculator
         p.c_model = cmbCalc.SelectedIndex
         ' Editbefore
-        p.m_edit = IIf(mnuEdit.Checked = True, 1, 0) << 31 >> 31
+        p.m_edit = mnuEdit.Checked
 
     End Sub
 
