@@ -1,5 +1,4 @@
 Partial Public Class InfoForm
-    Inherits System.Windows.Forms.Form
 
     Public Sub New(ByVal lbookno As Integer, ByVal lbooksize As Long, ByVal lbookname As String)
         MyBase.New()
