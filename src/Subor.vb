@@ -252,11 +252,9 @@ errors: OtvorSubor = False
 
     ' Prevod textu
     Public Function Preved(ByVal znak As String) As String
-        Dim s1 As String
         Dim s2 As String
 
-        s1 = znak
-        Select Case (s1)
+        Select Case (znak)
             Case "č"
                 s2 = "c"
             Case "Č"
@@ -297,8 +295,6 @@ errors: OtvorSubor = False
                 s2 = "U"
             Case "ž"
                 s2 = "z"
-            Case "Ž"
-                s2 = "Z"
             Case "Ž"
                 s2 = "Z"
 
